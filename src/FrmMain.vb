@@ -61,6 +61,27 @@ ErrorHandler:
     End Sub
 
 
+    Private Sub OnReceive(ByVal ar As IAsyncResult)
+        On Error GoTo ErrorHandler
+        Dim tClient As Client = ar.AsyncState
+        Dim iBytes As Integer = tClient.tcpSocket.EndReceive(ar)
+        'The client closed its end: close ours and read no more.
+        If iBytes = 0 Then
+            tClient.tcpSocket.Close()
+            Exit Sub
+        End If
+        Dim sData As String = System.Text.Encoding.UTF8.GetString(tClient.bReceiverBuffer, 0, iBytes)
+        'Hand the text to the form's own thread: a timer started from a socket thread never ticks.
+        Me.BeginInvoke(New Action(Of String)(AddressOf Client.srBuff.Append), sData)
+        Me.BeginInvoke(New MethodInvoker(AddressOf tmrDecode.Start))
+        tClient.tcpSocket.BeginReceive(tClient.bReceiverBuffer, 0, 16383, SocketFlags.None, _
+                                       New AsyncCallback(AddressOf OnReceive), tClient)
+        Exit Sub
+ErrorHandler:
+        ErrorMessage("Error Receiving Data", "Socket Error")
+    End Sub
+
+
     Private Sub tmrDecode_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrDecode.Tick
         On Error GoTo ErrorHandler
         Dim i As Integer
@@ -109,7 +130,9 @@ ErrorHandler:
         If gvtNewPort Then
             Dim tLocalAddress As IPAddress = IPAddress.Any 'Listen on all interfaces for client.
             Dim tLocalEP As New IPEndPoint(tLocalAddress, gvlListenPort)
-            'Bind to the local host IP address and start listening.
+            'Close the old listener, then bind a new one to the local host IP address and start listening.
+            listenSocket.Close()
+            listenSocket = New Socket(AddressFamily.InterNetwork, SocketType.Stream, ProtocolType.Tcp)
             listenSocket.Bind(tLocalEP)
             listenSocket.Listen(50)
             listenSocket.BeginAccept(New AsyncCallback(AddressOf OnAccept), Nothing)

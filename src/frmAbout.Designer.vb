@@ -111,6 +111,7 @@ Partial Class frmAbout
         Me.Controls.Add(Me.lblCompnayName)
         Me.Controls.Add(Me.btnOk)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.KeyPreview = True
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.Name = "frmAbout"
         Me.Text = "GARRETRA Send Mail Information"
