@@ -11,7 +11,7 @@ Public Class ProgramTests
     Public Sub Start_ListensOnTheSettingsPort_AndFileExitEndsIt()
         Dim listen = FreePort()
         Using p As New RunningProgram(Settings(listen, FreePort()))
-            Assert.True(p.Connects(listen))
+            Assert.True(Connects(listen))
             Xdo("search --sync --name ""^GARRETRA Send Mail$"" mousemove --window %1 25 12 click 1 sleep 1 mousemove --window %1 60 61 click 1")
             Assert.True(p.Process.WaitForExit(15000))
         End Using
@@ -20,7 +20,7 @@ Public Class ProgramTests
     <Fact>
     Public Sub Start_WithNoSettingsFile_ListensOnTheFirstRunPort()
         Using p As New RunningProgram(Nothing)
-            Assert.True(p.Connects(1450))
+            Assert.True(Connects(1450))
         End Using
     End Sub
 
@@ -28,7 +28,7 @@ Public Class ProgramTests
     Public Sub Relay_MailsSubjectAndBody_OrTheDefaultSubject_AndNothingWithoutTheBacktick()
         Dim listen = FreePort(), mailPort = FreePort()
         Using smtp As New MailServer(mailPort), p As New RunningProgram(Settings(listen, mailPort))
-            Assert.True(p.Connects(listen))
+            Assert.True(Connects(listen))
             p.Send(listen, "Greeting:Hello there`")
             Dim mail = smtp.WaitForMail(1)
             Assert.Contains("From: sender@example.org", mail)
@@ -54,7 +54,7 @@ Public Class ProgramTests
     Public Sub SendFailure_IsLoggedAndTheNextMessageIsRelayed()
         Dim listen = FreePort(), mailPort = FreePort()
         Using p As New RunningProgram(Settings(listen, mailPort))
-            Assert.True(p.Connects(listen))
+            Assert.True(Connects(listen))
             p.Send(listen, "Down:Not delivered`")
             Dim errorLog = Path.Combine(p.Folder, "Errorlog.txt")
             Assert.True(SpinWait.SpinUntil(Function() File.Exists(errorLog) AndAlso File.ReadAllText(errorLog).Contains("Error:"), 20000))
@@ -70,15 +70,29 @@ Public Class ProgramTests
     Public Sub Setup_PortFieldKeepsDigitsAndBackspace_AndTheNewListenPortTakesConnections()
         Dim listen = FreePort(), newPort = FreePort()
         Using p As New RunningProgram(Settings(listen, FreePort()))
-            Assert.True(p.Connects(listen))
+            Assert.True(Connects(listen))
             Xdo("search --sync --name ""^GARRETRA Send Mail$"" mousemove --window %1 25 12 click 1 sleep 1 mousemove --window %1 68 39 click 1")
             Xdo("search --sync --name ""^Setup$"" sleep 1 type 9")
             Xdo("key BackSpace type x" & newPort)
             Xdo("search --name ""^Setup$"" mousemove --window %1 85 405 click 1")
-            Assert.True(p.Connects(newPort))
+            Assert.True(Connects(newPort))
             Assert.Contains("Listen Port:" & newPort & vbCrLf, File.ReadAllText(Path.Combine(p.Folder, "GARRETRASend.dat")))
         End Using
     End Sub
+
+    ' True once something listens on the port, tried for up to 30 seconds.
+    Friend Shared Function Connects(ByVal port As Integer) As Boolean
+        Return SpinWait.SpinUntil(Function()
+                                      Try
+                                          Using c As New TcpClient("127.0.0.1", port)
+                                              Return True
+                                          End Using
+                                      Catch ex As SocketException
+                                          Thread.Sleep(200)
+                                          Return False
+                                      End Try
+                                  End Function, 30000)
+    End Function
 
     Friend Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
@@ -116,19 +130,6 @@ Friend Class RunningProgram
         Process = Process.Start(start)
     End Sub
 
-    Public Function Connects(ByVal port As Integer) As Boolean
-        Return Threading.SpinWait.SpinUntil(Function()
-                                                Try
-                                                    Using c As New TcpClient("127.0.0.1", port)
-                                                        Return True
-                                                    End Using
-                                                Catch ex As SocketException
-                                                    Threading.Thread.Sleep(200)
-                                                    Return False
-                                                End Try
-                                            End Function, 30000)
-    End Function
-
     Public Sub Send(ByVal port As Integer, ByVal text As String)
         Using c As New TcpClient("127.0.0.1", port)
             Dim bytes = System.Text.Encoding.UTF8.GetBytes(text)
@@ -158,15 +159,7 @@ Friend Class MailServer
                                                   End SyncLock
                                               End Sub
         Server.BeginOutputReadLine()
-        Threading.SpinWait.SpinUntil(Function()
-                                         Try
-                                             Using c As New TcpClient("127.0.0.1", port)
-                                                 Return True
-                                             End Using
-                                         Catch ex As SocketException
-                                             Return False
-                                         End Try
-                                     End Function, 20000)
+        Assert.True(ProgramTests.Connects(port))
     End Sub
 
     Public Function Count() As Integer
