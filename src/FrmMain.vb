@@ -53,8 +53,8 @@ ErrorHandler:
         Clients(gviClientCount).tcpSocket.BeginReceive(Clients(gviClientCount).bReceiverBuffer, 0, 16383, SocketFlags.None, _
                                                        New AsyncCallback(AddressOf OnReceive), Clients(gviClientCount))
 
-        listenSocket.BeginAccept(New AsyncCallback(AddressOf OnAccept), Nothing)
         gviClientCount += 1
+        listenSocket.BeginAccept(New AsyncCallback(AddressOf OnAccept), Nothing)
         Exit Sub
 ErrorHandler:
         ErrorMessage("Error Accepting Client", "Socket Error")
@@ -95,9 +95,9 @@ ErrorHandler:
                 imeat = InStr(1, sTest, "`")
                 If imeat > 1 Then
                     imeat1 = imeat
-                    Client.srBuff.Clear()
+                    Client.srBuff.Remove(0, imeat1)
                     'The message might contain a subject line.
-                    imeat = InStr(1, sTest, ":")
+                    imeat = InStr(1, Mid(sTest, 1, imeat1), ":")
                     If imeat > 0 Then
                         gvsSubject = Mid(sTest, 1, imeat - 1)
                         gvsBody = Mid(sTest, imeat + 1, imeat1 - imeat - 1)

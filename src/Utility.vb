@@ -89,9 +89,9 @@ Module Utility
 ErrorMessage:
         gvsSubject = "Error Reading GARRETRASend.dat file"
         ErrorMessage(("File Error"), gvsSubject)
+        FileClose(file_num)
         ' Deleting the file makes the next call fall back to the first-run defaults.
         Kill(gvsLocalPath & "GARRETRASend.dat")
-        FileClose(file_num)
         Return False
     End Function
     ''' <summary>
@@ -104,10 +104,6 @@ ErrorMessage:
         Dim cKey, cOut, sWork As String
         WriteIniFile = False
 
-        If Dir(gvsLocalPath & "GARRETRASend.dat") <> "" Then
-            Kill(gvsLocalPath & "GARRETRASend.dat")
-        End If
-
         cKey = ""
         For i = 1 To Len(gvsPassword)
             ' Adds each character's 1-based position, so "ab" becomes "bd". A sum above 32767
@@ -115,6 +111,10 @@ ErrorMessage:
             nKey = AscW(Mid(gvsPassword, i, 1)) + i
             cKey = cKey & ChrW(nKey)
         Next i
+
+        If Dir(gvsLocalPath & "GARRETRASend.dat") <> "" Then
+            Kill(gvsLocalPath & "GARRETRASend.dat")
+        End If
 
         'Open File
         j = FreeFile()
@@ -189,6 +189,8 @@ ErrorMessage:
         Catch ex As Exception
             LogError("Error: " & ex.ToString)
         End Try
+        basicMessage.Dispose()
+        basicSmtpClient.Dispose()
     End Function
 
     ''' <summary>
@@ -395,8 +397,8 @@ ErrorMessage:
         Exit Sub
 
 ErrorMessage:
+        ' This handler does not call ErrorMessage, since that logs through here and would fail again.
         sWork = "Error logging error"
-        ErrorMessage(("Log File Error"), sWork)
         FileClose(intLogFile)
 
     End Sub

@@ -49,7 +49,7 @@ Public Class FormAndUtilityTests
     End Sub
 
     <Fact>
-    Public Sub Logs_At2048000BytesOrMore_AreCopiedToADatedNameAndStartedAfresh()
+    Public Sub Logs_At2048000BytesOrMore_AreCopiedToADatedNameAndStartedAfresh_AndAnUnwritableErrorLogIsLeft()
         gvsLocalPath = NewFolder()
         File.WriteAllBytes(gvsLocalPath & "Eventlog.txt", New Byte(2047998) {})
         LogEvent("below")
@@ -64,6 +64,11 @@ Public Class FormAndUtilityTests
         LogError("rolled")
         Assert.Equal(2, Directory.GetFiles(gvsLocalPath, "Errorlog*").Length)
         Assert.Contains("GARRETRA Send Mail Error Logfile", File.ReadAllText(gvsLocalPath & "Errorlog.txt"))
+
+        ' An error log that cannot be written ends the call; it must not log its own failure over and over.
+        gvsLocalPath = NewFolder()
+        Directory.CreateDirectory(gvsLocalPath & "Errorlog.txt")
+        LogError("not written")
     End Sub
 
     <Fact>

@@ -25,7 +25,7 @@ Public Class ProgramTests
     End Sub
 
     <Fact>
-    Public Sub Relay_MailsSubjectAndBody_OrTheDefaultSubject_AndNothingWithoutTheBacktick()
+    Public Sub Relay_MailsSubjectAndBody_OrTheDefaultSubject_KeepsTextAfterTheBacktick_AndNothingWithoutIt()
         Dim listen = FreePort(), mailPort = FreePort()
         Using smtp As New MailServer(mailPort), p As New RunningProgram(Settings(listen, mailPort))
             Assert.True(Connects(listen))
@@ -44,9 +44,17 @@ Public Class ProgramTests
             Assert.Contains("Greeting: to recipient@example.org", log)
             Assert.Contains("Relayed: to recipient@example.org", log)
 
+            ' A colon after the backtick belongs to the next message, and the rest of the text waits for its backtick.
+            p.Send(listen, "Hello`Next:tw")
+            Assert.Contains(vbCrLf & "Hello", smtp.WaitForMail(3))
+            p.Send(listen, "o`")
+            mail = smtp.WaitForMail(4)
+            Assert.Contains("Subject: Next", mail)
+            Assert.Contains(vbCrLf & "two", mail)
+
             p.Send(listen, "No closing mark")
             Thread.Sleep(3000)
-            Assert.Equal(2, smtp.Count)
+            Assert.Equal(4, smtp.Count)
         End Using
     End Sub
 
