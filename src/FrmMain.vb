@@ -85,25 +85,25 @@ ErrorHandler:
     Private Sub tmrDecode_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrDecode.Tick
         On Error GoTo ErrorHandler
         Dim i As Integer
-        Dim imeat As Integer
-        Dim imeat1 As Integer
+        Dim iPos As Integer
+        Dim iEnd As Integer
         Dim sTest As String
 
         For i = 0 To gviClientCount - 1
             If Client.srBuff.Length > 1 Then
                 sTest = Client.srBuff.ToString
-                imeat = InStr(1, sTest, "`")
-                If imeat > 1 Then
-                    imeat1 = imeat
-                    Client.srBuff.Remove(0, imeat1)
+                iPos = InStr(1, sTest, "`")
+                If iPos > 1 Then
+                    iEnd = iPos
+                    Client.srBuff.Remove(0, iEnd)
                     'The message might contain a subject line.
-                    imeat = InStr(1, Mid(sTest, 1, imeat1), ":")
-                    If imeat > 0 Then
-                        gvsSubject = Mid(sTest, 1, imeat - 1)
-                        gvsBody = Mid(sTest, imeat + 1, imeat1 - imeat - 1)
+                    iPos = InStr(1, Mid(sTest, 1, iEnd), ":")
+                    If iPos > 0 Then
+                        gvsSubject = Mid(sTest, 1, iPos - 1)
+                        gvsBody = Mid(sTest, iPos + 1, iEnd - iPos - 1)
                     Else
                         gvsSubject = gvsDefaultSubject
-                        gvsBody = Mid(sTest, 1, imeat1 - 1)
+                        gvsBody = Mid(sTest, 1, iEnd - 1)
                     End If
                     SendMail()
                 End If
