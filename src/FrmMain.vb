@@ -12,7 +12,7 @@ Public Class FrmMain
     End Sub
 
     'On form load, initialize winsock objects, define IP endpoints and start listening.
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FrmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo ErrorHandler
         'Build the path to the program data on the local machine.
 
