@@ -31,7 +31,7 @@ Public Class FrmMain
         listenSocket.Bind(tLocalEP)
         listenSocket.Listen(50)
         listenSocket.BeginAccept(New AsyncCallback(AddressOf OnAccept), Nothing)
-        lblListen.Text = "Listen for messages on port: " & CStr(gvlListenPort)
+        lblListen.Text = "Listen for messages on port: " & gvlListenPort
         ReDim Clients(0)
         Exit Sub
 ErrorHandler:

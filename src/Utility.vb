@@ -88,7 +88,7 @@ Module Utility
 
 ErrorMessage:
         gvsSubject = "Error Reading GARRETRASend.dat file"
-        ErrorMessage(("File Error"), gvsSubject)
+        ErrorMessage("File Error", gvsSubject)
         FileClose(file_num)
         ' Deleting the file makes the next call fall back to the first-run defaults.
         Kill(gvsLocalPath & "GARRETRASend.dat")
@@ -162,7 +162,7 @@ ErrorMessage:
 
 ErrorMessage:
         gvsSubject = "Error Writing GARRETRASend.dat file"
-        ErrorMessage(("File Error"), gvsSubject)
+        ErrorMessage("File Error", gvsSubject)
         FileClose(j)
         Return WriteIniFile
     End Function
@@ -240,7 +240,7 @@ ErrorMessage:
 
 ErrorMessage:
         sWork = "Error creating logfile"
-        ErrorMessage(("Log File Error"), sWork)
+        ErrorMessage("Log File Error", sWork)
         FileClose(intLogFile)
 
     End Sub
@@ -347,7 +347,7 @@ ErrorMessage:
         sWork = "Error Logging Message"
         ' ErrorMessage writes to the error log, not this one. FileClose with no argument closes
         ' every file opened with FileOpen.
-        ErrorMessage(("Log File Error"), sWork)
+        ErrorMessage("Log File Error", sWork)
         FileClose()
 
     End Sub

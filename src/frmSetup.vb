@@ -15,7 +15,6 @@ Public Class frmSetup
         gvlMailport = Val(txtMailPort.Text)
         gvsUsername = txtUserName.Text
         gvsPassword = txtPassword.Text
-        gvsSendAddress = gvsSendAddress
         gvsSender = txtSender.Text
 
         gvsSendAddress = txtReceipient.Text
