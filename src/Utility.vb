@@ -224,7 +224,7 @@ ErrorMessage:
         sWork = "GARRETRA Send Mail Event Logfile"
         PrintLine(intLogFile, sWork)
 
-        sWork = "Version: Version 01.00.0000 - 09/30/2014"
+        sWork = "Version: " & gcVersionInfo
         sWork = sWork + vbCrLf
         PrintLine(intLogFile, sWork)
 
@@ -272,7 +272,7 @@ ErrorMessage:
         sWork = "GARRETRA Send Mail Error Logfile"
         PrintLine(intLogFile, sWork)
 
-        sWork = "Version: Version 01.00.0000 - 09/30/2014"
+        sWork = "Version: " & gcVersionInfo
         sWork = sWork + vbCrLf
         PrintLine(intLogFile, sWork)
 
